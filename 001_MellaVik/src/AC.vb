@@ -1,0 +1,2 @@
+Public Class AC
+End Class

@@ -1,0 +1,3 @@
+Public Class BSP
+
+End Class
