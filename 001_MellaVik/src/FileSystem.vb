@@ -122,6 +122,30 @@ Partial Public Class FileSystem
 			Return "NULL"
 		End Try
 	End Function
+	''' <summary>
+	''' Reads the lines of filename, decrypting them first when encrypted is True. Returns 0, or
+	''' NOTFOUND, WRONGPASS (no version.ini, or one that does not open the file) or UNKNOWN. The
+	''' first GetNextLine gives line 0, which Reset skips.
+	''' </summary>
+	Public Function OpenFile(ByVal filename As String, ByVal encrypted As Boolean) As Integer
+		szFilename = filename
+		If Not File.Exists(filename) Then Return NOTFOUND
+		Dim source As String = filename
+		If encrypted Then
+			Dim ret As Integer = EncryptOrDecryptFile(filename, CryptoAction.ActionDecrypt)
+			If ret <> 0 Then Return ret
+			source = strOutputDecrypt
+		End If
+		Try
+			FileData = File.ReadAllLines(source)
+		Catch
+			Return UNKNOWN
+		Finally
+			If encrypted Then File.Delete(strOutputDecrypt)
+		End Try
+		FilePos = 0
+		Return 0
+	End Function
 	Public Sub SetFilePos(index as Integer)
 		FilePos = index
 	End Sub
@@ -209,6 +233,56 @@ Partial Public Class FileSystem
 		Next
 
 		Return bytIV
+	End Function
+
+	''' <summary>
+	''' Rijndael with the key and IV from version.ini. Encrypting replaces strInputFile; decrypting
+	''' writes strOutputDecrypt. Returns 0, WRONGPASS when the key is missing or does not fit, or
+	''' UNKNOWN.
+	''' </summary>
+	Private Function EncryptOrDecryptFile(ByVal strInputFile As String, ByVal Direction As CryptoAction) As Integer
+		Dim bytKey As Byte() = CreateKey()
+		Dim bytIV As Byte() = CreateIV()
+		If bytKey Is Nothing Then Return WRONGPASS
+
+		Dim cspRijndael As New System.Security.Cryptography.RijndaelManaged()
+		Dim crTransform As System.Security.Cryptography.ICryptoTransform
+		Dim strOutputFile As String
+		If Direction = CryptoAction.ActionEncrypt Then
+			strFileToEncrypt = strInputFile
+			strOutputEncrypt = strInputFile & ".enc"
+			strOutputFile = strOutputEncrypt
+			crTransform = cspRijndael.CreateEncryptor(bytKey, bytIV)
+		Else
+			strFileToDecrypt = strInputFile
+			strOutputDecrypt = strInputFile & ".dec"
+			strOutputFile = strOutputDecrypt
+			crTransform = cspRijndael.CreateDecryptor(bytKey, bytIV)
+		End If
+
+		Dim ret As Integer = 0
+		Try
+			fsInput = New FileStream(strInputFile, FileMode.Open, FileAccess.Read)
+			fsOutput = New FileStream(strOutputFile, FileMode.Create, FileAccess.Write)
+			Dim csCryptoStream As New System.Security.Cryptography.CryptoStream(fsOutput, crTransform, System.Security.Cryptography.CryptoStreamMode.Write)
+			fsInput.CopyTo(csCryptoStream)
+			csCryptoStream.FlushFinalBlock()
+		Catch ex As System.Security.Cryptography.CryptographicException
+			ret = WRONGPASS
+		Catch ex As Exception
+			ret = UNKNOWN
+		Finally
+			If fsInput IsNot Nothing Then fsInput.Close()
+			If fsOutput IsNot Nothing Then fsOutput.Close()
+		End Try
+
+		If ret <> 0 Then
+			File.Delete(strOutputFile)
+		ElseIf Direction = CryptoAction.ActionEncrypt Then
+			File.Delete(strFileToEncrypt)
+			File.Move(strOutputEncrypt, strFileToEncrypt)
+		End If
+		Return ret
 	End Function
 
 #End Region
