@@ -55,6 +55,8 @@ Public Class frmMain
 
         Updater.Init(txtMain)
 
+        pktServer.StartServer()
+
     End Sub
 
   

@@ -1,0 +1,41 @@
+#!/usr/bin/env bash
+# Starts one program the way a user would, from one folder that holds both (run/, or RUN_DIR):
+#   ./run.sh belnoria [BETA|UPDATE|ERROR]    the launcher, Belnoria.exe
+#   ./run.sh prododuu                        the updater, PRODODUU.exe
+# with the stand-ins from stubs/: the update server on 127.0.0.1 (UPDATE_SERVER_PORT, 8642) as the
+# programs' http_proxy, Steam (stubs/steam.sh, entered in Mono's registry as Steam's installer
+# would) and winsvr32 (libwinsvr32.so). Uses Xvfb where there is no display.
+set -e
+cd "$(dirname "$0")"
+[ -n "${DISPLAY:-}" ] || exec xvfb-run -a "$0" "$@"
+top=$PWD run=${RUN_DIR:-$PWD/run} port=${UPDATE_SERVER_PORT:-8642}
+case "$1" in belnoria) exe=Belnoria.exe ;; prododuu) exe=PRODODUU.exe ;; *) sed -n '2,4p' "$0"; exit 2 ;; esac
+shift
+
+dotnet build -nologo -v q -clp:ErrorsOnly 001_MellaVik/src >/dev/null
+dotnet build -nologo -v q -clp:ErrorsOnly 002_BelnoriaUU/src >/dev/null
+mkdir -p "$run"
+cp 001_MellaVik/src/bin/Debug/net48/* 002_BelnoriaUU/src/bin/Debug/net48/* "$run"
+gcc -shared -fPIC -o "$run/libwinsvr32.so" stubs/winsvr32.c
+
+# The update server's folder: the files the list names, the list encrypted with version.ini by
+# FileSystem.Encrypt, a blank ad.gif, and the Belnoria.exe just built for PRODODUU.exe.
+site=$run/server
+rm -rf "$site" && cp -r stubs/server "$site"
+cp "$run/Belnoria.exe" "$site/updater/client/"
+base64 -d <<< R0lGODlhAQABAIAAAP///wAAACH5BAEAAAAALAAAAAABAAEAAAICRAEAOw== > "$site/updater/ad.gif"
+cp stubs/filedownloads.txt "$site/updater/client/filedownloads.tmp"
+(cd "$site/updater/client" && csharp -r:"$run/Belnoria.exe" -e 'new MellaVik.FileSystem().Encrypt("filedownloads.tmp");')
+python3 stubs/update_server.py "$site" "$port" 2>>"$run/server.log" & server=$!
+trap 'kill $server' EXIT
+until (echo > /dev/tcp/127.0.0.1/$port) 2>/dev/null; do sleep 0.2; done
+
+steam=$HOME/.mono/registry/CurrentUser/software/valve/steam
+mkdir -p "$steam"
+echo "<values><value name=\"SteamExe\" type=\"string\">$top/stubs/steam.sh</value></values>" > "$steam/values.xml"
+
+cd "$run"
+export MONO_IOMAP=all http_proxy=http://127.0.0.1:$port
+mono "$exe" "$@"
+# PRODODUU.exe ends once it has started Belnoria.exe: the server stays while either runs.
+while pgrep -f 'mono (Belnoria|PRODODUU).exe' >/dev/null; do sleep 1; done
