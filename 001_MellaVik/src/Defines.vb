@@ -269,6 +269,12 @@ Module Defines
     End Property
 
     Public Sub ConsolePrint(ByVal text As String)
+        ' Other threads hand the text to the form's thread: Mono's X11 driver hangs for good when
+        ' another thread makes the console scroll.
+        If frmMain.InvokeRequired Then
+            frmMain.Invoke(New Action(Of String)(AddressOf ConsolePrint), text)
+            Exit Sub
+        End If
         ' The newline comes before the text, so each call starts a new line and then scrolls to
         ' it.
         frmMain.txtMain.AppendText(vbCrLf & text)
@@ -276,6 +282,10 @@ Module Defines
     End Sub
 
     Public Sub ConsoleAppend(ByVal text As String)
+        If frmMain.InvokeRequired Then
+            frmMain.Invoke(New Action(Of String)(AddressOf ConsoleAppend), text)
+            Exit Sub
+        End If
         ' Continues the current line and does not scroll.
         frmMain.txtMain.AppendText(text)
     End Sub

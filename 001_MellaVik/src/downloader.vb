@@ -61,7 +61,9 @@ Module Downloader
     Private Sub _HTTPDownloader_BytesReceived( _
            ByVal DownloadURLItem As pelvifen.http_downloaderItem, _
            ByVal Bytes As Integer, ByVal TotalBytes As Integer) Handles _HTTPDownloader.BytesReceived
-
+        bytesdown = Bytes
+        ' Bytes per millisecond are about kilobytes per second.
+        If timer.ElapsedMilliseconds > 0 Then Speed = bytesdown / timer.ElapsedMilliseconds
     End Sub
 
     Private Sub _HTTPDownloader_DownloadFailed( _
@@ -72,12 +74,14 @@ Module Downloader
 
     Private Sub _HTTPDownloader_EndFileDownload( _
             ByVal DownloadURLItem As pelvifen.http_downloaderItem) Handles _HTTPDownloader.EndFileDownload
-
+        timer.Stop()
     End Sub
 
     Private Sub _HTTPDownloader_StartedFileDownload( _
             ByVal DownloadURLItem As pelvifen.http_downloaderItem) Handles _HTTPDownloader.StartedFileDownload
-
+        bytesdown = 0
+        timer.Reset()
+        timer.Start()
     End Sub
 
 #End Region

@@ -152,6 +152,8 @@ Public Class http_downloader
                 nArrSize = Nothing
                 nBytesSoFar = Nothing
                 fs.Close()
+                sr.Close()
+                x.Close()
 
             Catch ex As Exception
                 RaiseEvent DownloadFailed(httpItem, Err.Description)
