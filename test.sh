@@ -13,6 +13,6 @@ export http_proxy=http://127.0.0.1:$port
 
 status=0
 for tests in 001_MellaVik/tests/bin/Debug/net48/MellaVik.Tests.dll 002_BelnoriaUU/tests/bin/Debug/net48/BelnoriaUU.Tests.dll; do
-    (cd "$(dirname "$tests")" && timeout 900 mono xunit.console.exe "$(basename "$tests")" -noshadow -parallel none) || status=1
+    (cd "$(dirname "$tests")" && timeout 600 mono xunit.console.exe "$(basename "$tests")" -noshadow -parallel none) || status=1
 done
 exit $status

@@ -27,6 +27,22 @@ Module TestSupport
         Return full
     End Function
 
+    Public Const VersionIni As String = "[Belnoria]" & vbCrLf & "version=5.01b" & vbCrLf
+
+    ''' <summary>
+    ''' Serves version.ini and the download list made of lines, encrypted with that version.ini.
+    ''' </summary>
+    Sub ServeList(ByVal ParamArray lines() As String)
+        Dim here As String = Environment.CurrentDirectory
+        InNewFolder()
+        File.WriteAllText("version.ini", VersionIni)
+        File.WriteAllLines("filedownloads.tmp", lines)
+        Call New MellaVik.FileSystem().Encrypt("filedownloads.tmp")
+        Serve("updater/client/version.ini", VersionIni)
+        File.Copy("filedownloads.tmp", Serve("updater/client/filedownloads.tmp", ""), True)
+        Environment.CurrentDirectory = here
+    End Sub
+
     Function MainForm() As MellaVik.frmMain
         Return GetType(MellaVik.Defines).GetField("frmMain", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
     End Function

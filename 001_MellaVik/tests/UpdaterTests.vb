@@ -1,0 +1,87 @@
+Imports System.IO
+Imports MellaVik
+
+Public Class UpdaterTests
+    Public Sub New()
+        InStartupFolder()
+        MainForm().txtMain.Clear()
+    End Sub
+
+    Private Shared ReadOnly Property Console() As String
+        Get
+            Return MainForm().txtMain.Text
+        End Get
+    End Property
+
+    <Fact>
+    Public Sub WithoutVersionIniTheGameNeedsAnUpdate()
+        ServeList("Updater:5.01b", "|")
+        Dim updater As New Updater
+        updater.ThreadedInit()
+        Assert.Contains("Belnoria needs to be updated.", Console)
+        Assert.True(updater.NeedsUpdate)
+        Assert.True(UpdateBtn)
+        Assert.False(Offline)
+    End Sub
+
+    <Fact>
+    Public Sub MatchingVersionIniIsUpToDate()
+        ServeList("Updater:5.01b", "|")
+        File.WriteAllText("version.ini", VersionIni)
+        Dim updater As New Updater
+        updater.ThreadedInit()
+        Assert.Contains("Your version seems to be up to date.", Console)
+        Assert.False(updater.NeedsUpdate)
+        Assert.True(UpdateBtn)
+        Assert.True(PlayBelnoria)
+    End Sub
+
+    <Fact>
+    Public Sub UnreachableListGoesOffline()
+        ServeList("Updater:5.01b", "|")
+        File.Delete(Serve("updater/client/filedownloads.tmp", ""))
+        Call New Updater().ThreadedInit()
+        Assert.Contains("You are now in offline mode", Console)
+        Assert.True(Offline)
+        Assert.False(UpdateBtn)
+        Assert.True(PlayBelnoria)
+    End Sub
+
+    <Fact>
+    Public Sub ScriptPutsTheFilesInPlaceAndCountsTheErrors()
+        If Directory.Exists("maps") Then Directory.Delete("maps", True)
+        Directory.CreateDirectory("maps")
+        File.WriteAllText("maps/old.txt", "old")
+        File.WriteAllText("maps/a.txt", "a")
+        Serve("updater/client/maps/good.bsp", "good map")
+        Serve("updater/client/maps/bad.bsp", "not the listed map")
+        Serve("updater/client/maps/extra.bsp", "extra map")
+        sSettings.AddSetting("Get the extra maps?", True)
+        ServeList("Updater:5.01b", "http://www.belnoria.example/updater|http://www.gamemod.example", "|",
+                  "DIR maps/",
+                  "FIL good.bsp:8:9B3CFA52:40163D23D788AC3C5AE7D9A4E633D3B:7718E9E553CED6F258AEFCF87D361F151FB46C7",
+                  "FIL bad.bsp:8:9B3CFA52:40163D23D788AC3C5AE7D9A4E633D3B:7718E9E553CED6F258AEFCF87D361F151FB46C7",
+                  "DEL old.txt",
+                  "REN a.txt:b.txt",
+                  "REM Maps checked.",
+                  "CHO {:Get the extra maps?",
+                  "FOL extra.bsp",
+                  "CHO }")
+
+        Dim updater As New Updater
+        updater.SetProgressBar(New ProgressBar)
+        updater.Init(Nothing)
+        updater.ThreadUpdate()
+
+        Assert.Equal("good map", File.ReadAllText("maps/good.bsp"))
+        Assert.False(File.Exists("maps/bad.bsp"))
+        Assert.False(File.Exists("maps/old.txt"))
+        Assert.Equal("a", File.ReadAllText("maps/b.txt"))
+        Assert.Equal("extra map", File.ReadAllText("maps/extra.bsp"))
+        Assert.Contains("Downloading bad.bsp... Downloaded wrong version!", Console)
+        Assert.Contains("Maps checked.", Console)
+        Assert.Contains("There were 1 errors while updating.", Console)
+        Assert.True(updater.NeedsUpdate)
+        Assert.True(PlayBelnoria)
+    End Sub
+End Class
