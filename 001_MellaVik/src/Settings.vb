@@ -61,6 +61,7 @@ Public Class Settings
 						tbTemp = New System.Windows.Forms.TextBox()
 						With tbTemp
 							.Text = ValueList(X)
+							.Tag = X
 							.Size = New System.Drawing.Size(SetW - 14, 20)
 							.Location = New System.Drawing.Point(SetX, SetY + 20)
 						End With
@@ -92,6 +93,7 @@ Public Class Settings
 							' TrackBar throws when the value lies outside min..max, which sends
 							' control to the Catch below.
 							.Value = ValueList(X)
+							.Tag = X
 							.Location = New System.Drawing.Point(SetX, SetY + 20)
 						End With
 
@@ -118,6 +120,7 @@ Public Class Settings
 							.Size = New System.Drawing.Size(SettingsList(X).Length * 7 + 15, 20)
 							.Text = SettingsList(X)
 							.CheckState = IIf(CType(ValueList(X), Boolean), CheckState.Checked, CheckState.Unchecked)
+							.Tag = X
 							.Location = New System.Drawing.Point(SetX, SetY)
 						End With
 
@@ -153,6 +156,7 @@ Public Class Settings
 								.Text = tmpsplit(Y)
 								.Size = New System.Drawing.Size(tmpsplit(Y).Length * 7 + 15, 20)
 								.Parent = lblTemp
+								.Tag = X
 								.Location = New System.Drawing.Point(SetX, SetY + 15)
 								' Options are numbered from 1, so a stored 0 checks none of them.
 								If CByte(Y) = ValueList(X) Then
@@ -233,8 +237,10 @@ Public Class Settings
 		ReDim SettingsList(0), ValueList(0), TypeList(0)
 	End Sub
 	''' <summary>
-	''' OK and Cancel behave alike: the form is emptied, closed and replaced, so the next
-	''' CreateSettings starts fresh. Clicks on the form itself match neither caption.
+	''' OK first puts the values of the dialog's controls, which carry their setting's index in Tag,
+	''' back into ValueList for StoreSettings; Cancel drops them. Both then empty, close and replace
+	''' the form, so the next CreateSettings starts fresh. Clicks on the form itself match neither
+	''' caption.
 	''' </summary>
 	Private Sub ButtonClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles frmSet.Click
 		Try
@@ -245,7 +251,17 @@ Public Class Settings
 					frmSet = New System.Windows.Forms.Form()
 
 				Case "OK"
-
+					For Each ctl As Control In frmSet.Controls
+						If TypeOf ctl Is CheckBox Then
+							ValueList(ctl.Tag) = CType(ctl, CheckBox).Checked
+						ElseIf TypeOf ctl Is System.Windows.Forms.TextBox Then
+							ValueList(ctl.Tag) = ctl.Text
+						ElseIf TypeOf ctl Is TrackBar Then
+							ValueList(ctl.Tag) = CType(ctl, TrackBar).Value
+						ElseIf TypeOf ctl Is System.Windows.Forms.RadioButton AndAlso CType(ctl, System.Windows.Forms.RadioButton).Checked Then
+							ValueList(ctl.Tag) = CByte(Array.IndexOf(Split(SettingsList(ctl.Tag), "|"), ctl.Text))
+						End If
+					Next
 					frmSet.Controls.Clear()
 					frmSet.Close()
 					frmSet = New System.Windows.Forms.Form()
@@ -259,7 +275,10 @@ Public Class Settings
 		ReDim SettingsList(0) ' Initialize with 1 to prevent problems in other functions
 		ReDim ValueList(0) ' Initialize with 1 to prevent problems during value access
 		ReDim TypeList(0) ' Initialize with 1 to prevent problems during typecheck access
-		XML.GetAllSettings(ValueList, SettingsList, TypeList)
+		If XML.GetAllSettings(ValueList, SettingsList, TypeList) Then
+			' The stored lists come without the spare slot.
+			ReDim Preserve SettingsList(SettingsList.GetUpperBound(0) + 1), ValueList(ValueList.GetUpperBound(0) + 1), TypeList(TypeList.GetUpperBound(0) + 1)
+		End If
 	End Sub
 
 	'Stores all settings

@@ -288,7 +288,7 @@ Public Class Updater
                                         'set a remember
                                         For I = 2 To tA.GetUpperBound(0)
                                             If InStr(tA(I), Result) Then
-                                                sSettings.AddSetting(Question, CType(I, Byte))
+                                                sSettings.AddSetting(Question, CType(I - 1, Byte))
                                             End If
                                         Next
                                     End If

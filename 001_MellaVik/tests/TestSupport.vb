@@ -48,19 +48,29 @@ Module TestSupport
     End Function
 
     ''' <summary>
-    ''' Runs act on the first shown form that fits, from the modal loop that shows it.
+    ''' Runs show, and act on the first shown form that fits from the modal loop that show starts.
+    ''' A failure in act closes that form and fails the test.
     ''' </summary>
-    Sub OnDialog(ByVal fits As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+    Sub WithDialog(ByVal show As Action, ByVal fits As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+        Dim failure As Exception = Nothing
         Dim tm As New Timer With {.Interval = 100}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                     If f.Visible AndAlso fits(f) Then
                                         tm.Stop()
-                                        act(f)
+                                        Try
+                                            act(f)
+                                        Catch ex As Exception
+                                            failure = ex
+                                            f.DialogResult = DialogResult.Cancel
+                                        End Try
                                         Exit For
                                     End If
                                 Next
                             End Sub
         tm.Start()
+        show()
+        tm.Stop()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 End Module

@@ -56,6 +56,7 @@ Public Class UpdaterTests
         Serve("updater/client/maps/good.bsp", "good map")
         Serve("updater/client/maps/bad.bsp", "not the listed map")
         Serve("updater/client/maps/extra.bsp", "extra map")
+        Serve("updater/client/maps/low.wav", "small sounds")
         sSettings.AddSetting("Get the extra maps?", True)
         ServeList("Updater:5.01b", "http://www.belnoria.example/updater|http://www.gamemod.example", "|",
                   "DIR maps/",
@@ -64,6 +65,9 @@ Public Class UpdaterTests
                   "DEL old.txt",
                   "REN a.txt:b.txt",
                   "REM Maps checked.",
+                  "PRE low.wav:small sound pack",
+                  "PRE high.wav:full sound pack",
+                  "CHO Which sound pack?:sound.wav:low.wav:high.wav",
                   "CHO {:Get the extra maps?",
                   "FOL extra.bsp",
                   "CHO }")
@@ -71,13 +75,19 @@ Public Class UpdaterTests
         Dim updater As New Updater
         updater.SetProgressBar(New ProgressBar)
         updater.Init(Nothing)
-        updater.ThreadUpdate()
+        WithDialog(AddressOf updater.ThreadUpdate, Function(f) TypeOf f Is frmOption,
+                   Sub(f)
+                       CType(f, frmOption).chkRemember.Checked = True
+                       f.Controls.OfType(Of Button)().First(Function(b) b.Text = "low.wav").PerformClick()
+                   End Sub)
 
         Assert.Equal("good map", File.ReadAllText("maps/good.bsp"))
         Assert.False(File.Exists("maps/bad.bsp"))
         Assert.False(File.Exists("maps/old.txt"))
         Assert.Equal("a", File.ReadAllText("maps/b.txt"))
         Assert.Equal("extra map", File.ReadAllText("maps/extra.bsp"))
+        Assert.Equal("small sounds", File.ReadAllText("maps/sound.wav"))
+        Assert.Equal(CByte(1), sSettings.GetSomeSetting("Which sound pack?"))
         Assert.Contains("Downloading bad.bsp... Downloaded wrong version!", Console)
         Assert.Contains("Maps checked.", Console)
         Assert.Contains("There were 1 errors while updating.", Console)
