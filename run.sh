@@ -34,8 +34,20 @@ steam=$HOME/.mono/registry/CurrentUser/software/valve/steam
 mkdir -p "$steam"
 echo "<values><value name=\"SteamExe\" type=\"string\">$top/stubs/steam.sh</value></values>" > "$steam/values.xml"
 
+# Mono names another process after its runtime's file, not after its assembly, so the programs run
+# on a copy of the runtime named Belnoria (a program that they start runs on it too): the launcher's
+# duplicate check and PRODODUU.exe's wait then find the launcher. Python adopts the programs that
+# outlive the one that started them and reaps each at once when it ends, as Windows forgets an ended
+# process; it returns when all have ended, and the server stops then.
+cp /usr/bin/mono-sgen "$run/Belnoria"
 cd "$run"
 export MONO_IOMAP=all http_proxy=http://127.0.0.1:$port
-mono "$exe" "$@"
-# PRODODUU.exe ends once it has started Belnoria.exe: the server stays while either runs.
-while pgrep -f 'mono (Belnoria|PRODODUU).exe' >/dev/null; do sleep 1; done
+python3 -c '
+import ctypes, os, subprocess, sys
+ctypes.CDLL(None).prctl(36, 1)  # PR_SET_CHILD_SUBREAPER
+subprocess.Popen(sys.argv[1:])
+while True:
+    try:
+        os.wait()
+    except ChildProcessError:
+        break' ./Belnoria "$exe" "$@"
