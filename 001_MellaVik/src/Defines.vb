@@ -160,6 +160,10 @@ Module Defines
             Return CInt(frmMain.lblLate.Text)
         End Get
         Set(ByVal Value As Integer)
+            If frmMain.InvokeRequired Then
+                frmMain.Invoke(New Action(Sub() Latency = Value))
+                Exit Property
+            End If
             frmMain.lblLate.Visible = True
             frmMain.lblLatelbl.Visible = True
             frmMain.lblLate.Text = Value.ToString
@@ -171,6 +175,10 @@ Module Defines
             Return frmMain.cmdUpdate.Enabled
         End Get
         Set(ByVal Value As Boolean)
+            If frmMain.InvokeRequired Then
+                frmMain.Invoke(New Action(Sub() UpdateBtn = Value))
+                Exit Property
+            End If
             frmMain.cmdUpdate.Enabled = Value
         End Set
     End Property
@@ -180,6 +188,10 @@ Module Defines
             Return bOffline
         End Get
         Set(ByVal Value As Boolean)
+            If frmMain.InvokeRequired Then
+                frmMain.Invoke(New Action(Sub() Offline = Value))
+                Exit Property
+            End If
             ' Going offline also disables the update button. Going online leaves that button as it
             ' is.
             bOffline = Value
@@ -207,6 +219,10 @@ Module Defines
             Return _HostURL
         End Get
         Set(ByVal Value As String)
+            If frmMain.InvokeRequired Then
+                frmMain.Invoke(New Action(Sub() Ad = Value))
+                Exit Property
+            End If
             ' Image.FromFile keeps the file locked until the image is disposed, so the image is
             ' disposed before the delete.
             If File.Exists("ad.gif") Then
@@ -255,6 +271,10 @@ Module Defines
             Return CInt(frmMain.lblSpeed.Text)
         End Get
         Set(ByVal Value As Integer)
+            If frmMain.InvokeRequired Then
+                frmMain.Invoke(New Action(Sub() Speed = Value))
+                Exit Property
+            End If
             frmMain.lblSpeed.Visible = True
             frmMain.lblSpeedlbl.Visible = True
             ' The label shows the value followed by " kb/s".
@@ -269,8 +289,9 @@ Module Defines
     End Property
 
     Public Sub ConsolePrint(ByVal text As String)
-        ' Other threads hand the text to the form's thread: Mono's X11 driver hangs for good when
-        ' another thread makes the console scroll.
+        ' Other threads hand their work on the form's controls to the form's thread, here and in
+        ' the setters above and below: Mono's Windows Forms is not thread-safe, and its X11 driver
+        ' hangs for good when another thread makes the console scroll.
         If frmMain.InvokeRequired Then
             frmMain.Invoke(New Action(Of String)(AddressOf ConsolePrint), text)
             Exit Sub
@@ -295,6 +316,10 @@ Module Defines
             Return frmMain.cmdStart.Enabled
         End Get
         Set(ByVal Value As Boolean)
+            If frmMain.InvokeRequired Then
+                frmMain.Invoke(New Action(Sub() PlayBelnoria = Value))
+                Exit Property
+            End If
             frmMain.cmdStart.Enabled = Value
         End Set
     End Property

@@ -328,7 +328,8 @@ Public Class Updater
                     End Select
 NextLoop:
                     sTemp = dwFile.GetNextLine
-                    ProgBar.Value = (dwFile.GetCurrentLine / dwFile.GetMaxLines) * 100
+                    Dim showProgress As Action = Sub() ProgBar.Value = (dwFile.GetCurrentLine / dwFile.GetMaxLines) * 100
+                    If ProgBar.InvokeRequired Then ProgBar.Invoke(showProgress) Else showProgress()
                 End While
                 If ErrCount = 0 Then
                     ConsolePrint("All Updates Successful!")

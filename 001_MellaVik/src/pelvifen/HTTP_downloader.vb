@@ -108,9 +108,7 @@ Public Class http_downloader
             Try
                 bDLFailed = False
                 RaiseEvent StartedFileDownload(httpItem)
-                If _progressbar IsNot Nothing Then
-                    Me._progressbar.Value = 0
-                End If
+                OnProgressBar(Sub() Me._progressbar.Value = 0)
 
                 Dim tmpReq As System.Net.HttpWebRequest = DirectCast(System.Net.HttpWebRequest.Create(httpItem.DownloadURL), System.Net.HttpWebRequest)
 
@@ -118,18 +116,16 @@ Public Class http_downloader
                 Dim fs As IO.FileStream = New IO.FileStream(CreateDirectoryIfNotExist(httpItem.Folder) & "_" & httpItem.Filename, IO.FileMode.Create)
 
                 Dim sr As IO.Stream = tmpReq.GetResponse.GetResponseStream
-                If _progressbar IsNot Nothing Then
-                    Me._progressbar.Minimum = 0
-                End If
+                OnProgressBar(Sub() Me._progressbar.Minimum = 0)
 
                 Console.WriteLine(x.ContentLength)
-                If _progressbar IsNot Nothing Then
-                    If x.ContentLength > 0 Then
-                        Me._progressbar.Maximum = x.ContentLength
-                    Else
-                        Me._progressbar.Maximum = 0
-                    End If
-                End If
+                OnProgressBar(Sub()
+                                  If x.ContentLength > 0 Then
+                                      Me._progressbar.Maximum = x.ContentLength
+                                  Else
+                                      Me._progressbar.Maximum = 0
+                                  End If
+                              End Sub)
 
                 Dim FileSize As Int32 = x.ContentLength
 
@@ -140,13 +136,13 @@ Public Class http_downloader
                     nBytesSoFar = nBytesSoFar + nArrSize
                     RaiseEvent BytesReceived(httpItem, nBytesSoFar, FileSize)
 
-                    If _progressbar IsNot Nothing Then
-                        If _progressbar.Value + nArrSize <= _progressbar.Maximum Then
-                            Me._progressbar.Value = Me._progressbar.Value + nArrSize
-                        Else
-                            Me._progressbar.Value = Me._progressbar.Maximum
-                        End If
-                    End If
+                    OnProgressBar(Sub()
+                                      If _progressbar.Value + nArrSize <= _progressbar.Maximum Then
+                                          Me._progressbar.Value = Me._progressbar.Value + nArrSize
+                                      Else
+                                          Me._progressbar.Value = Me._progressbar.Maximum
+                                      End If
+                                  End Sub)
                     System.Windows.Forms.Application.DoEvents()
                 Loop Until (nArrSize = 0) Or _Cancel
                 nArrSize = Nothing
@@ -185,6 +181,18 @@ Public Class http_downloader
         Return True
 
     End Function
+
+    ' Changes the progress bar, if there is one, on the bar's own thread: Mono's Windows Forms is
+    ' not thread-safe.
+    Private Sub OnProgressBar(ByVal change As Action)
+        If _progressbar Is Nothing Then
+            Exit Sub
+        ElseIf _progressbar.InvokeRequired Then
+            _progressbar.Invoke(change)
+        Else
+            change()
+        End If
+    End Sub
 
     Private Function CreateDirectoryIfNotExist(Path As String) As String
         If Len(Path) > 0 Then
