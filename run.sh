@@ -14,21 +14,28 @@ shift
 
 dotnet build -nologo -v q -clp:ErrorsOnly 001_MellaVik/src >/dev/null
 dotnet build -nologo -v q -clp:ErrorsOnly 002_BelnoriaUU/src >/dev/null
+# A program started from the folder may still run: a changed file replaces the one it has open, an
+# unchanged one stays.
+put() { cmp -s "$1" "$2" || cp --remove-destination "$1" "$2"; }
 mkdir -p "$run"
-cp 001_MellaVik/src/bin/Debug/net48/* 002_BelnoriaUU/src/bin/Debug/net48/* "$run"
-gcc -shared -fPIC -o "$run/libwinsvr32.so" stubs/winsvr32.c
+for f in 001_MellaVik/src/bin/Debug/net48/* 002_BelnoriaUU/src/bin/Debug/net48/*; do put "$f" "$run/${f##*/}"; done
+gcc -shared -fPIC -o "$run/libwinsvr32.tmp" stubs/winsvr32.c
+put "$run/libwinsvr32.tmp" "$run/libwinsvr32.so"
 
 # The update server's folder: the files the list names, the list encrypted with version.ini by
-# FileSystem.Encrypt, a blank ad.gif, and the Belnoria.exe just built for PRODODUU.exe.
-site=$run/server
-rm -rf "$site" && cp -r stubs/server "$site"
-cp "$run/Belnoria.exe" "$site/updater/client/"
-base64 -d <<< R0lGODlhAQABAIAAAP///wAAACH5BAEAAAAALAAAAAABAAEAAAICRAEAOw== > "$site/updater/ad.gif"
-cp stubs/filedownloads.txt "$site/updater/client/filedownloads.tmp"
-(cd "$site/updater/client" && csharp -r:"$run/Belnoria.exe" -e 'new MellaVik.FileSystem().Encrypt("filedownloads.tmp");')
-python3 stubs/update_server.py "$site" "$port" 2>>"$run/server.log" & server=$!
-trap 'kill $server' EXIT
-until (echo > /dev/tcp/127.0.0.1/$port) 2>/dev/null; do sleep 0.2; done
+# FileSystem.Encrypt, a blank ad.gif, and the Belnoria.exe just built for PRODODUU.exe. Where the
+# port answers, an earlier run.sh serves them and keeps serving until all programs have ended.
+if ! (echo > /dev/tcp/127.0.0.1/$port) 2>/dev/null; then
+    site=$run/server
+    rm -rf "$site" && cp -r stubs/server "$site"
+    cp "$run/Belnoria.exe" "$site/updater/client/"
+    base64 -d <<< R0lGODlhAQABAIAAAP///wAAACH5BAEAAAAALAAAAAABAAEAAAICRAEAOw== > "$site/updater/ad.gif"
+    cp stubs/filedownloads.txt "$site/updater/client/filedownloads.tmp"
+    (cd "$site/updater/client" && csharp -r:"$run/Belnoria.exe" -e 'new MellaVik.FileSystem().Encrypt("filedownloads.tmp");')
+    python3 stubs/update_server.py "$site" "$port" 2>>"$run/server.log" & server=$!
+    trap 'while pgrep -x Belnoria >/dev/null; do sleep 1; done; kill $server' EXIT
+    until (echo > /dev/tcp/127.0.0.1/$port) 2>/dev/null; do sleep 0.2; done
+fi
 
 steam=$HOME/.mono/registry/CurrentUser/software/valve/steam
 mkdir -p "$steam"
@@ -38,8 +45,8 @@ echo "<values><value name=\"SteamExe\" type=\"string\">$top/stubs/steam.sh</valu
 # on a copy of the runtime named Belnoria (a program that they start runs on it too): the launcher's
 # duplicate check and PRODODUU.exe's wait then find the launcher. Python adopts the programs that
 # outlive the one that started them and reaps each at once when it ends, as Windows forgets an ended
-# process; it returns when all have ended, and the server stops then.
-cp /usr/bin/mono-sgen "$run/Belnoria"
+# process; it returns when all have ended. The server stops when no program named Belnoria runs.
+put /usr/bin/mono-sgen "$run/Belnoria"
 cd "$run"
 export MONO_IOMAP=all http_proxy=http://127.0.0.1:$port
 python3 -c '
