@@ -30,5 +30,26 @@ Public Class HttpDownloaderTests
         downloader.DownloadURLitems.Add("http://updates.example/updater/client/none.exe")
         Assert.False(downloader.Download())
         Assert.Equal("none.exe", failed)
+        downloader.DownloadURLitems.Add("https://updates.example/updater/client/secure.exe")
+        Assert.Equal("secure.exe", downloader.DownloadURLitems(1).Filename)
+    End Sub
+
+    <Fact>
+    Public Sub CancelKeepsTheOlderCopyAndTheNextDownloadRuns()
+        Serve("Belnoria.exe", New String("x"c, 5000))
+        Dim target As String = Path.Combine(Application.StartupPath, "Belnoria.exe")
+        File.WriteAllText(target, "old build")
+
+        Dim downloader As New http_downloader
+        Dim cancel As Boolean = True
+        AddHandler downloader.BytesReceived, Sub() If cancel Then downloader.Cancel()
+        downloader.DownloadURLitems.Add("http://updates.example/updater/client/Belnoria.exe")
+        For attempt As Integer = 1 To 2
+            Assert.Throws(Of Exception)(Function() downloader.Download())
+        Next
+        Assert.Equal("old build", File.ReadAllText(target))
+        cancel = False
+        Assert.True(downloader.Download())
+        Assert.Equal(5000, New FileInfo(target).Length)
     End Sub
 End Class

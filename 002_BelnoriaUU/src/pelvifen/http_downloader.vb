@@ -79,11 +79,15 @@ Public Class http_downloader
         Dim bfileError As Boolean = False       ' TRUE - When errors found while downloading file
         Dim btotalError As Boolean              ' TRUE - When one or more downloaded file errors found
 
+        _Cancel = False
         For Each item As http_downloaderItem In _http_collection_items
+            Dim ResponseObj As HttpWebResponse = Nothing
+            Dim f As FileStream = Nothing
 
             Try
                 'File Transaction start here
                 bfileError = False
+                bread = 0
                 RaiseEvent StartedFileDownload(item)
 
                 If CType(_progressbar, System.Windows.Forms.ProgressBar) Is Nothing = False Then _progressbar.Value = 0
@@ -93,12 +97,11 @@ Public Class http_downloader
                 RequestObj = WebRequest.Create(item.DownloadURL)
 
                 ' Gets the HTTP response
-                Dim ResponseObj As HttpWebResponse
                 ResponseObj = RequestObj.GetResponse
 
 
                 'File Stream started
-                Dim f As New FileStream(CreateDirectoryIfNotExist(item.Folder) & "_" & item.Filename, _
+                f = New FileStream(CreateDirectoryIfNotExist(item.Folder) & "_" & item.Filename, _
                                     FileMode.Create)
 
                 ' Gets the response stream of the web request, we assign the stream to a filestream
@@ -132,11 +135,15 @@ Public Class http_downloader
                     End If
                     Call System.Windows.Forms.Application.DoEvents()
                 Loop While Not (bret = 0 Or _Cancel)
+                ' A cancelled download is only part of the file, so it must not replace the one in place
+                bfileError = _Cancel
 
                 bret = 0
                 bread = 0
 
                 f.Close() 'Close file stream
+                stream.Close()
+                ResponseObj.Close()
 
             Catch ex As Exception
                 'Raise the error event
@@ -144,6 +151,8 @@ Public Class http_downloader
                 Call System.Windows.Forms.Application.DoEvents()
                 bfileError = True
                 btotalError = True
+                If f IsNot Nothing Then f.Close()
+                If ResponseObj IsNot Nothing Then ResponseObj.Close()
             End Try
 
             'Start - File transfer completed replace _filename

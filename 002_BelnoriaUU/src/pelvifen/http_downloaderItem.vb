@@ -18,7 +18,7 @@ Public Class http_downloaderItem
             DownloadURL = _UrlToDownload
         End Get
         Set(ByVal Value As String)
-            If InStr(Value, "http://") > 0 Then
+            If InStr(Value, "http://") > 0 Or InStr(Value, "https://") > 0 Then
                 Dim tempArr() As String = Split(Value, "/")
                 _Filename = tempArr(UBound(tempArr))
                 _UrlToDownload = Value
