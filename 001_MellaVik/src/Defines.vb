@@ -123,7 +123,7 @@ Module Defines
         If PosHTTP Then
             Return strURL.Substring(6 + 1, Pos - PosHTTP - 1)
         Else
-            Return strURL.Substring(1, Pos + 4)
+            Return strURL.Substring(0, Pos + 3)
         End If
 
     End Function
@@ -203,13 +203,20 @@ Module Defines
             graph.FillRectangle(SystemBrushes.Control, 0, 0, frmMain.picStatus.Width, frmMain.picStatus.Height)
             graph.SmoothingMode = Drawing2D.SmoothingMode.None
             If Value = False Then
-                graph.DrawString("Online", New Font("verdana", 10, FontStyle.Bold), Brushes.Green, 28, 0)
+                Using fnt As New Font("verdana", 10, FontStyle.Bold)
+                    graph.DrawString("Online", fnt, Brushes.Green, 28, 0)
+                End Using
             Else
-                graph.DrawString("OFFLINE", New Font("verdana", 12, FontStyle.Bold), Brushes.Red, 15, 0)
+                Using fnt As New Font("verdana", 12, FontStyle.Bold)
+                    graph.DrawString("OFFLINE", fnt, Brushes.Red, 15, 0)
+                End Using
                 UpdateBtn = False
             End If
+            Dim oldStatus As Image = frmMain.picStatus.Image
             frmMain.picStatus.Image = bmp1
-            ' The bitmap stays in use by picStatus; only the drawing surface is released.
+            ' The bitmap stays in use by picStatus; the one it replaces and the drawing surface are
+            ' released.
+            If oldStatus IsNot Nothing Then oldStatus.Dispose()
             graph.Dispose()
         End Set
     End Property
@@ -268,7 +275,7 @@ Module Defines
 
     Public Property Speed() As Integer
         Get
-            Return CInt(frmMain.lblSpeed.Text)
+            Return CInt(frmMain.lblSpeed.Text.Replace(" kb/s", ""))
         End Get
         Set(ByVal Value As Integer)
             If frmMain.InvokeRequired Then

@@ -38,6 +38,9 @@ Public Class Settings
 		SetX = 15
 
 		SetW = 414
+		' A dialog shut with its close box, or one that failed partway, keeps its controls until
+		' this call.
+		frmSet.Controls.Clear()
 
 		' An upper bound of 0 means only the spare slot exists, so a default is added instead of
 		' showing an empty dialog.
@@ -90,9 +93,9 @@ Public Class Settings
 							.Size = New System.Drawing.Size(SetW - 14, 20)
 							.Minimum = tmpsplit(1)
 							.Maximum = tmpsplit(2)
-							' TrackBar throws when the value lies outside min..max, which sends
-							' control to the Catch below.
-							.Value = ValueList(X)
+							' TrackBar throws when the value lies outside min..max, so a stored value
+							' outside them shows at the nearer end.
+							.Value = Math.Min(Math.Max(CInt(ValueList(X)), .Minimum), .Maximum)
 							.Tag = X
 							.Location = New System.Drawing.Point(SetX, SetY + 20)
 						End With
@@ -157,6 +160,10 @@ Public Class Settings
 								.Size = New System.Drawing.Size(tmpsplit(Y).Length * 7 + 15, 20)
 								.Parent = lblTemp
 								.Tag = X
+								' All option buttons sit on the form, so OptionClicked checks them
+								' by the group that Tag names.
+								.AutoCheck = False
+								AddHandler .Click, AddressOf OptionClicked
 								.Location = New System.Drawing.Point(SetX, SetY + 15)
 								' Options are numbered from 1, so a stored 0 checks none of them.
 								If CByte(Y) = ValueList(X) Then
@@ -232,6 +239,11 @@ Public Class Settings
 
 			CreateSettings()
 		End Try
+	End Sub
+	Private Sub OptionClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
+		For Each ctl As Control In frmSet.Controls
+			If TypeOf ctl Is System.Windows.Forms.RadioButton AndAlso ctl.Tag = sender.Tag Then CType(ctl, System.Windows.Forms.RadioButton).Checked = ctl Is sender
+		Next
 	End Sub
 	Public Sub ClearSettings()
 		ReDim SettingsList(0), ValueList(0), TypeList(0)

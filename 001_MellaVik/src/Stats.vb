@@ -223,9 +223,13 @@ Public Class Stats
         g.DrawRectangle(p, 75, 155, 20, 70)
         g.DrawRectangle(p, 115, 155, 20, 70)
 
-        ' The bitmap stays in use by the picture box, so only the Graphics is disposed.
+        ' The bitmap stays in use by the picture box; the one it replaces, the Pen and the Graphics
+        ' are disposed.
+        Dim oldBody As Image = frmStats.picBody.Image
         frmStats.picBody.Image = bitmp
+        If oldBody IsNot Nothing Then oldBody.Dispose()
 
+        p.Dispose()
         g.Dispose()
 
     End Sub

@@ -176,11 +176,11 @@ Public Class Updater
                         Exit Sub
                     End If
                     If isNoDownload Then
-                        If sTemp.Substring(0, 3).ToUpper <> "CHO" Then
+                        If Left(sTemp, 3).ToUpper <> "CHO" Then
                             GoTo NextLoop
                         End If
                     End If
-                    Select Case sTemp.Substring(0, 3).ToUpper
+                    Select Case Left(sTemp, 3).ToUpper
                         Case "DIR"
                             sTemp = sTemp.Substring(4)
                             CurrentDirectory = sTemp
@@ -239,7 +239,8 @@ Public Class Updater
                             Result = ""
                             If tA(0) = "{" Then
                                 SearchSetting = tA(1)
-                                If sSettings.GetSomeSetting(SearchSetting) <> Nothing Then
+                                If sSettings.GetSomeSetting(SearchSetting) IsNot Nothing Then
+                                    isNoDownload = Not sSettings.GetSomeSetting(SearchSetting)
                                     GoTo NextLoop
                                 End If
                                 frm.SetQuestion(SearchSetting)
@@ -348,6 +349,8 @@ NextLoop:
             PlayBelnoria = True
         Catch ex As Exception
             MessageBox.Show("Error: " & Err.Number & vbCrLf & "Description:" & Err.Description & vbCrLf & "Current Line:" & sTemp & vbCrLf & "Next Line: " & dwFile.GetNextLine)
+            UpdateBtn = True
+            PlayBelnoria = True
         End Try
     End Sub
 

@@ -38,6 +38,9 @@ Partial Public Class frmOption
         For Count = 0 To btnButtons.GetUpperBound(0) - 1
             Controls.Remove(btnButtons(Count))
         Next
+        ' Count is now the number of buttons; the rows that CreateButton added below the first one
+        ' are given back.
+        If Count > 0 Then Height -= btnButtons(Count - 1).Top - btnButtons(0).Top
         ReDim btnButtons(0)
     End Sub
 
@@ -83,7 +86,7 @@ Partial Public Class frmOption
         btnButtons(Count).Location = New Point(X, Y)
     End Sub
 
-    Private Sub btnButtons_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
+    Private Sub btnButtons_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Clicktext = sender.Text
         Clearbuttons()
         ' Hide, not Close, so the Closing reset does not run here.

@@ -41,6 +41,7 @@ Public Class XML
         End If
         DS.Tables(Category).Columns.Remove(Field)
         DS.WriteXml(mXmlFile, XmlWriteMode.WriteSchema)
+        Return True
     End Function
 
     Public Function WriteSettings(ByVal [Category] As String, ByVal Field As String, ByVal Value As Object, ByVal xDataType As Type) As Boolean
@@ -62,7 +63,7 @@ Public Class XML
             DS.Tables(Category).Rows(0)(Field) = Value
         End If
         DS.WriteXml(mXmlFile, XmlWriteMode.WriteSchema)
-
+        Return True
     End Function
     Public Sub New(ByVal XmlFile As String)
         If Dir(XmlFile) = "" Then

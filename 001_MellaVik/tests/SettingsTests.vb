@@ -41,11 +41,14 @@ Public Class SettingsTests
         settings.AddSetting("Nickname", "Vik")
         settings.AddSetting("Volume|0|10", 5)
         settings.AddSetting("Sound pack|low|high", CByte(1))
+        settings.AddSetting("Map pack|harbor|castle", CByte(2))
         Dim changeAndPress = Function(caption As String) Sub(f As Form)
                                                              f.Controls.OfType(Of CheckBox)().Single().Checked = False
                                                              f.Controls.OfType(Of TextBox)().Single().Text = "Mella"
                                                              f.Controls.OfType(Of TrackBar)().Single().Value = 7
-                                                             f.Controls.OfType(Of RadioButton)().First(Function(r) r.Text = "high").Checked = True
+                                                             Dim options = f.Controls.OfType(Of RadioButton)().ToDictionary(Function(r) r.Text)
+                                                             options("high").PerformClick()
+                                                             Assert.Equal({False, True, False, True}, {options("low").Checked, options("high").Checked, options("harbor").Checked, options("castle").Checked})
                                                              Press(f, caption)
                                                          End Sub
 
@@ -60,5 +63,22 @@ Public Class SettingsTests
         Assert.Equal("Mella", stored.GetSomeSetting("Nickname"))
         Assert.Equal(7, stored.GetSomeSetting("Volume"))
         Assert.Equal(CByte(2), stored.GetSomeSetting("Sound pack"))
+    End Sub
+
+    <Fact>
+    Public Sub ClosedDialogIsBuiltAfreshWithASliderOutsideItsRange()
+        Dim settings As New Settings
+        settings.AddSetting("Nickname", "Vik")
+        settings.AddSetting("Volume|0|10", 15)
+        Dim shown As New List(Of String)
+        For Each time As Integer In {1, 2}
+            WithDialog(AddressOf settings.CreateSettings, AddressOf IsSettings,
+                       Sub(f)
+                           shown.Add(f.Controls.Count & " controls, volume " & f.Controls.OfType(Of TrackBar)().Single().Value)
+                           f.Close()
+                       End Sub)
+        Next
+        Assert.Equal({"6 controls, volume 10", "6 controls, volume 10"}, shown)
+        Assert.Equal("Vik", settings.GetSomeSetting("Nickname"))
     End Sub
 End Class

@@ -93,5 +93,64 @@ Public Class UpdaterTests
         Assert.Contains("There were 1 errors while updating.", Console)
         Assert.True(updater.NeedsUpdate)
         Assert.True(PlayBelnoria)
+        Assert.True(Speed >= 0)
+    End Sub
+
+    <Fact>
+    Public Sub RememberedNoSkipsItsSectionUnasked()
+        If Directory.Exists("maps") Then Directory.Delete("maps", True)
+        Serve("updater/client/maps/beta.bsp", "beta map")
+        sSettings.AddSetting("Get the beta maps?", False)
+        ServeList("Updater:5.01b", "http://www.belnoria.example/updater|http://www.gamemod.example", "|",
+                  "DIR maps/", "CHO {:Get the beta maps?", "FOL beta.bsp", "CHO }")
+
+        Dim updater As New Updater
+        updater.SetProgressBar(New ProgressBar)
+        updater.Init(Nothing)
+        ' Asked again, the question is answered Yes.
+        WithDialog(AddressOf updater.ThreadUpdate, Function(f) TypeOf f Is frmOption,
+                   Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Yes").PerformClick())
+        Assert.False(File.Exists("maps/beta.bsp"))
+        Assert.Contains("All Updates Successful!", Console)
+    End Sub
+
+    <Fact>
+    Public Sub FaultyLineEndsTheRunWithUpdateAndPlayBack()
+        ServeList("Updater:5.01b", "http://www.belnoria.example/updater|http://www.gamemod.example", "|", "FIL broken.bsp")
+        PlayBelnoria = False
+        Dim updater As New Updater
+        updater.SetProgressBar(New ProgressBar)
+        updater.Init(Nothing)
+        Dim message As Boolean
+        ' The error's message box has no caption.
+        WithDialog(AddressOf updater.ThreadUpdate, Function(f) f.Text = "",
+                   Sub(f)
+                       message = True
+                       f.Close()
+                   End Sub)
+        Assert.True(message)
+        Assert.True(UpdateBtn)
+        Assert.True(PlayBelnoria)
+    End Sub
+
+    <Fact>
+    Public Sub QuestionIgnoresClicksBesideItsButtonsAndKeepsItsSize()
+        Dim question As New frmOption
+        Dim sixButtons = Sub()
+                             For Each answer As String In {"1", "2", "3", "4", "5", "6"}
+                                 question.CreateButton(answer)
+                             Next
+                         End Sub
+        question.Show()
+        sixButtons()
+        Dim height As Integer = question.Height
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(question, {EventArgs.Empty})
+        Assert.Null(question.Result)
+        question.Controls.OfType(Of Button)().Last().PerformClick()
+        Assert.Equal("6", question.Result)
+        question.Show()
+        sixButtons()
+        Assert.Equal(height, question.Height)
+        question.Dispose()
     End Sub
 End Class

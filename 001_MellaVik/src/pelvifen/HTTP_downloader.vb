@@ -104,16 +104,20 @@ Public Class http_downloader
         Dim bDLFailed As Boolean = False
         Dim httpItem As http_downloaderItem
 
+        _Cancel = False
         For Each httpItem In Me._http_collection_items
+            Dim x As System.Net.HttpWebResponse = Nothing
+            Dim fs As IO.FileStream = Nothing
             Try
                 bDLFailed = False
+                nBytesSoFar = 0
                 RaiseEvent StartedFileDownload(httpItem)
                 OnProgressBar(Sub() Me._progressbar.Value = 0)
 
                 Dim tmpReq As System.Net.HttpWebRequest = DirectCast(System.Net.HttpWebRequest.Create(httpItem.DownloadURL), System.Net.HttpWebRequest)
 
-                Dim x As System.Net.HttpWebResponse = DirectCast(tmpReq.GetResponse(), System.Net.HttpWebResponse)
-                Dim fs As IO.FileStream = New IO.FileStream(CreateDirectoryIfNotExist(httpItem.Folder) & "_" & httpItem.Filename, IO.FileMode.Create)
+                x = DirectCast(tmpReq.GetResponse(), System.Net.HttpWebResponse)
+                fs = New IO.FileStream(CreateDirectoryIfNotExist(httpItem.Folder) & "_" & httpItem.Filename, IO.FileMode.Create)
 
                 Dim sr As IO.Stream = tmpReq.GetResponse.GetResponseStream
                 OnProgressBar(Sub() Me._progressbar.Minimum = 0)
@@ -145,6 +149,8 @@ Public Class http_downloader
                                   End Sub)
                     System.Windows.Forms.Application.DoEvents()
                 Loop Until (nArrSize = 0) Or _Cancel
+                ' A cancelled download is only part of the file, so it must not replace the one in place.
+                bDLFailed = _Cancel
                 nArrSize = Nothing
                 nBytesSoFar = Nothing
                 fs.Close()
@@ -156,6 +162,8 @@ Public Class http_downloader
                 Application.DoEvents()
                 bDLFailed = True
                 ret = 1
+                If fs IsNot Nothing Then fs.Close()
+                If x IsNot Nothing Then x.Close()
             End Try
             If Not bDLFailed Then
                 System.Windows.Forms.Application.DoEvents()
@@ -291,7 +299,7 @@ Public Class http_downloaderItem
         End Get
         Set(ByVal Value As String)
 
-            If InStr(Value, "http://") > 0 Then
+            If InStr(Value, "http://") > 0 Or InStr(Value, "https://") > 0 Then
                 Dim arr() As String = Split(Value, "/")
                 _Filename = arr(UBound(arr))
 
