@@ -130,12 +130,10 @@ Module Defines
 
     Public Function FindProcess(ByVal name As String) As Boolean
         Dim procs() As Process
-        Dim wow As Integer
 
         procs = Process.GetProcessesByName(name)
         ' The upper bound is -1 for an empty array, so any match returns True.
-        wow = procs.GetUpperBound(0)
-        If wow >= 0 Then Return True
+        If procs.GetUpperBound(0) >= 0 Then Return True
         Return False
     End Function
 

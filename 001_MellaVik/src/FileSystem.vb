@@ -49,7 +49,6 @@ Partial Public Class FileSystem
 	Protected Function ResolveKey() as String
 		dim version as String = FileChecks.GetCRC32("version.ini")
 		dim seed() as Char
-		dim resolved as String
 
 		if version = "NULL" then
 			Return ""
@@ -68,7 +67,6 @@ Partial Public Class FileSystem
 		seed = version.ToCharArray
 		dim idx as integer
 		dim idy as integer
-		dim x, y as Double
 
 		for idx = 0 to ret.GetUpperBound(0)
 			' The loop stops one short so that idy + 1 stays inside seed.
@@ -78,7 +76,6 @@ Partial Public Class FileSystem
 				End If
 			next
 		Next
-		resolved = ""
 
 		Return New String(ret)
 	End Function

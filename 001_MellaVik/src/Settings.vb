@@ -133,7 +133,6 @@ Public Class Settings
 						' and x = SetW / 2 = 207.
 						If SetX = 15 Then
 							SetX = SetW / 2
-							SetY = SetY
 						Else
 							SetX = 15
 							SetY += 20
@@ -180,7 +179,6 @@ Public Class Settings
 
 						If SetX = 15 Then
 							SetX = SetW / 2
-							SetY = SetY
 						Else
 							SetX = 15
 							SetY += 20

@@ -134,7 +134,6 @@ Public Class Updater
         Dim sTemp As String
         Dim tA() As String
         Dim frm As New frmOption
-        Dim tC As New clsPing
         Dim isNoDownload As Boolean
         Dim lng As Integer
         Dim intLowest As Integer = 999
@@ -257,7 +256,6 @@ Public Class Updater
 
                                 If Result.ToUpper = "NO" Then
                                     isNoDownload = True
-                                Else
                                 End If
                             ElseIf tA(0) = "}" Then
                                 'end if for no

@@ -23,12 +23,10 @@ Module Defines
 
     Public Function FindProcess(ByVal name As String) As Boolean
         Dim processes As System.Diagnostics.Process()
-        Dim n As Integer
 
         processes = System.Diagnostics.Process.GetProcessesByName(name)
 
-        n = processes.GetUpperBound(0)
-        If n >= 0 Then
+        If processes.GetUpperBound(0) >= 0 Then
             Return True
         End If
     End Function

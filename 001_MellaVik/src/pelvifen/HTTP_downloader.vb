@@ -151,8 +151,6 @@ Public Class http_downloader
                 Loop Until (nArrSize = 0) Or _Cancel
                 ' A cancelled download is only part of the file, so it must not replace the one in place.
                 bDLFailed = _Cancel
-                nArrSize = Nothing
-                nBytesSoFar = Nothing
                 fs.Close()
                 sr.Close()
                 x.Close()
