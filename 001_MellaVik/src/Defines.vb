@@ -80,7 +80,7 @@ Module Defines
         Dim hitCount As Integer = 0
         For Each theProceess In runningProcesses
             ' ProcessName has no ".exe" suffix, and Equals compares case-sensitively.
-            If theProceess.ProcessName.ToString.Equals(processName) Then
+            If theProceess.ProcessName.Equals(processName) Then
                 hitCount += 1
             End If
         Next

@@ -16,15 +16,13 @@ Public Class Packets
 	''' before amount is tested. After any error, one last drain runs and polling stops for good.
 	''' </summary>
 	Public Sub Listen()
-		Dim mymessage As Object
+		Dim mymessage() As Char = Nothing
 		Dim amount As Long = 0
 		Try
 			While 1
 				Do
-					Dim mytempmessage() As Char = CType(mymessage, Char())
-					Call GetSVR(mytempmessage, amount)
-					mymessage = mytempmessage
-					HandleData(CType(mymessage, String))
+					Call GetSVR(mymessage, amount)
+					HandleData(mymessage)
 				Loop Until amount = 0
 
 				System.Threading.Thread.Sleep(20000)
@@ -33,10 +31,8 @@ Public Class Packets
 			MsgBox(Except.ToString())
 			Try
 				Do
-					Dim mytempmessage() As Char = CType(mymessage, Char())
-					Call GetSVR(mytempmessage, amount)
-					mymessage = mytempmessage
-					HandleData(CType(mymessage, String))
+					Call GetSVR(mymessage, amount)
+					HandleData(mymessage)
 				Loop Until amount = 0
 			Catch
 			End Try

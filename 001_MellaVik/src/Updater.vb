@@ -251,7 +251,7 @@ Public Class Updater
                                     System.Windows.Forms.Application.DoEvents()
                                 End While
                                 If frm.Remember Then
-                                    sSettings.AddSetting(SearchSetting, IIf(Result.ToUpper = "YES", True, False))
+                                    sSettings.AddSetting(SearchSetting, Result.ToUpper = "YES")
                                 End If
 
                                 If Result.ToUpper = "NO" Then

@@ -90,7 +90,7 @@ Public Class http_downloader
                 bread = 0
                 RaiseEvent StartedFileDownload(item)
 
-                If CType(_progressbar, System.Windows.Forms.ProgressBar) Is Nothing = False Then _progressbar.Value = 0
+                If _progressbar IsNot Nothing Then _progressbar.Value = 0
 
                 ' Creates HttpRequest object for later get the response stream
                 Dim RequestObj As HttpWebRequest
@@ -108,9 +108,9 @@ Public Class http_downloader
                 Dim stream As Stream = RequestObj.GetResponse.GetResponseStream
 
                 ' This block set the value of progress bar when download begin
-                If CType(_progressbar, System.Windows.Forms.ProgressBar) Is Nothing = False Then _progressbar.Minimum = 0
+                If _progressbar IsNot Nothing Then _progressbar.Minimum = 0
                 Console.WriteLine(ResponseObj.ContentLength)
-                If CType(_progressbar, System.Windows.Forms.ProgressBar) Is Nothing = False Then
+                If _progressbar IsNot Nothing Then
                     If ResponseObj.ContentLength > 0 Then
                         _progressbar.Maximum = ResponseObj.ContentLength
                     Else
@@ -126,7 +126,7 @@ Public Class http_downloader
                     bread = bread + bret
                     RaiseEvent BytesReceived(item, bread, btotal)
                     ' This block will set the value of progress bar when download continues
-                    If CType(_progressbar, System.Windows.Forms.ProgressBar) Is Nothing = False Then
+                    If _progressbar IsNot Nothing Then
                         If _progressbar.Value + bret <= _progressbar.Maximum Then
                             _progressbar.Value += bret
                         Else
