@@ -73,7 +73,7 @@ Public Class Updater
 
                 UpdateBtn = True
                 PlayBelnoria = True
-            ElseIf x = 0 Or x = 4 Then
+            ElseIf x = 0 Or x = WRONGPASS Then
                 'get new filedownloads.tmp
                 ConsolePrint("Belnoria needs to be updated.")
                 NeedsUpdate = True
@@ -117,7 +117,7 @@ Public Class Updater
             Dim Temp As String()
 
             Temp = Split(dwFile.GetNextLine, ":")
-            If Temp(1) <> "5.01b" Then
+            If Temp(1) <> MyVersion Then
                 'new updater, run and exit
                 ConsolePrint("A new version of the updater is available.")
                 UpdateMainProgram()

@@ -159,7 +159,7 @@ Public Class http_downloader
                 RaiseEvent DownloadFailed(httpItem, Err.Description)
                 Application.DoEvents()
                 bDLFailed = True
-                ret = 1
+                ret = True
                 If fs IsNot Nothing Then fs.Close()
                 If x IsNot Nothing Then x.Close()
             End Try
