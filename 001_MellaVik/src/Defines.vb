@@ -75,12 +75,12 @@ Module Defines
     Private Function CheckForDuplicateProcess(ByVal processName As String) As Boolean
         ' store all the processes that have the same name as this one
         ' this should return at least 1 since this application is running
-        Dim theProceess As Process
+        Dim theProcess As Process
         Dim runningProcesses() As Process = Process.GetProcesses()
         Dim hitCount As Integer = 0
-        For Each theProceess In runningProcesses
+        For Each theProcess In runningProcesses
             ' ProcessName has no ".exe" suffix, and Equals compares case-sensitively.
-            If theProceess.ProcessName.Equals(processName) Then
+            If theProcess.ProcessName.Equals(processName) Then
                 hitCount += 1
             End If
         Next

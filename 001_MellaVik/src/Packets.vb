@@ -48,22 +48,22 @@ Public Class Packets
 		Else
 			Try
 				Dim packet As String = data.Substring(0, 4).toupper
-				Dim data2 As String = data.Substring(5)
+				Dim message As String = data.Substring(5)
 								
 				Select Case packet
 					Case "CONN"
 						ConsolePrint("The server you are playing on would like you to know: ")
-						ConsoleAppend(data2)
+						ConsoleAppend(message)
 					Case "BEAT"
 						ConsolePrint("The server you are playing on would like you to know: ")
-						ConsoleAppend(data2)
+						ConsoleAppend(message)
 					Case "ECHO"
 						ConsolePrint("The server you are playing on would like you to know: ")
-						ConsoleAppend(data2)
+						ConsoleAppend(message)
 					Case "STAT"
-						sStats.AddStat(data2)
+						sStats.AddStat(message)
 						ConsolePrint("The server you are playing on would like you to know: ")
-						ConsoleAppend(data2)
+						ConsoleAppend(message)
 				End Select
 			Catch
 			End Try

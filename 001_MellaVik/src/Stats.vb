@@ -76,12 +76,12 @@ Public Class Stats
 
 
     Sub New()
-        Dim i2 As Integer
+        Dim i As Integer
 
         MapStats(0) = New Statistics()
 
-        For i2 = 0 To WeaponStats.GetUpperBound(0)
-            WeaponStats(i2) = New Statistics()
+        For i = 0 To WeaponStats.GetUpperBound(0)
+            WeaponStats(i) = New Statistics()
         Next
     End Sub
 

@@ -59,9 +59,9 @@ Public Class Updater
                 Throw New Exception
             End If
             Offline = False
-            Dim x As Integer = dwFile.OpenFile("filedownloads.tmp", True)
+            Dim ret As Integer = dwFile.OpenFile("filedownloads.tmp", True)
             dwFile.DeleteFile()
-            If x = 0 AndAlso CheckUpdater() Then
+            If ret = 0 AndAlso CheckUpdater() Then
                 'good version
                 If mMode = Modes.update Then
                     'download everything
@@ -73,7 +73,7 @@ Public Class Updater
 
                 UpdateBtn = True
                 PlayBelnoria = True
-            ElseIf x = 0 Or x = WRONGPASS Then
+            ElseIf ret = 0 Or ret = WRONGPASS Then
                 'get new filedownloads.tmp
                 ConsolePrint("Belnoria needs to be updated.")
                 NeedsUpdate = True
@@ -83,10 +83,10 @@ Public Class Updater
                     ConsolePrint("This could be due to lack of internet connection, or it could be that the files have moved and a new version of the updater needs to be downloaded from www.belnoria.example")
                     Throw New Exception
                 End If
-                x = dwFile.OpenFile("filedownloads.tmp", True)
+                ret = dwFile.OpenFile("filedownloads.tmp", True)
                 dwFile.DeleteFile()
                 File.Delete("version.ini")
-                If x = 0 Then
+                If ret = 0 Then
                     If Not CheckUpdater() Then
                         ConsolePrint("Error reading update files.")
                         ConsolePrint("This could be due to lack of internet connection, or it could be that the files have been changed and a new version of the updater needs to be downloaded from www.belnoria.example")
@@ -135,7 +135,7 @@ Public Class Updater
         Dim tA() As String
         Dim frm As New frmOption
         Dim isNoDownload As Boolean
-        Dim lng As Integer
+        Dim pingTime As Integer
         Dim intLowest As Integer = 999
 
         While theInitThread.IsAlive
@@ -152,9 +152,9 @@ Public Class Updater
                 sTemp = dwFile.GetNextLine
                 While sTemp <> "|" And sTemp <> "NULL"
                     tA = Split(sTemp, "|")
-                    lng = Ping(MakeHost(tA(0)))
-                    If lng < intLowest And lng > 0 Then
-                        intLowest = lng
+                    pingTime = Ping(MakeHost(tA(0)))
+                    If pingTime < intLowest And pingTime > 0 Then
+                        intLowest = pingTime
                     End If
                     Latency = intLowest
                     Ad = tA(0) & "/ad.gif"

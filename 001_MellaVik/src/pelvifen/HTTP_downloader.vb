@@ -96,7 +96,7 @@ Public Class http_downloader
 
     Public Function Download() As Boolean
 
-        Dim ret As Boolean
+        Dim bAnyDLFailed As Boolean
         Dim arr(999) As [Byte]
 
         Dim nArrSize As Int32 = 0
@@ -106,7 +106,7 @@ Public Class http_downloader
 
         _Cancel = False
         For Each httpItem In Me._http_collection_items
-            Dim x As System.Net.HttpWebResponse = Nothing
+            Dim response As System.Net.HttpWebResponse = Nothing
             Dim fs As IO.FileStream = Nothing
             Try
                 bDLFailed = False
@@ -114,24 +114,24 @@ Public Class http_downloader
                 RaiseEvent StartedFileDownload(httpItem)
                 OnProgressBar(Sub() Me._progressbar.Value = 0)
 
-                Dim tmpReq As System.Net.HttpWebRequest = DirectCast(System.Net.HttpWebRequest.Create(httpItem.DownloadURL), System.Net.HttpWebRequest)
+                Dim request As System.Net.HttpWebRequest = DirectCast(System.Net.HttpWebRequest.Create(httpItem.DownloadURL), System.Net.HttpWebRequest)
 
-                x = DirectCast(tmpReq.GetResponse(), System.Net.HttpWebResponse)
+                response = DirectCast(request.GetResponse(), System.Net.HttpWebResponse)
                 fs = New IO.FileStream(CreateDirectoryIfNotExist(httpItem.Folder) & "_" & httpItem.Filename, IO.FileMode.Create)
 
-                Dim sr As IO.Stream = tmpReq.GetResponse.GetResponseStream
+                Dim sr As IO.Stream = request.GetResponse.GetResponseStream
                 OnProgressBar(Sub() Me._progressbar.Minimum = 0)
 
-                Console.WriteLine(x.ContentLength)
+                Console.WriteLine(response.ContentLength)
                 OnProgressBar(Sub()
-                                  If x.ContentLength > 0 Then
-                                      Me._progressbar.Maximum = x.ContentLength
+                                  If response.ContentLength > 0 Then
+                                      Me._progressbar.Maximum = response.ContentLength
                                   Else
                                       Me._progressbar.Maximum = 0
                                   End If
                               End Sub)
 
-                Dim FileSize As Int32 = x.ContentLength
+                Dim FileSize As Int32 = response.ContentLength
 
                 Do
                     nArrSize = sr.Read(arr, 0, 1000)
@@ -153,15 +153,15 @@ Public Class http_downloader
                 bDLFailed = _Cancel
                 fs.Close()
                 sr.Close()
-                x.Close()
+                response.Close()
 
             Catch ex As Exception
                 RaiseEvent DownloadFailed(httpItem, Err.Description)
                 Application.DoEvents()
                 bDLFailed = True
-                ret = True
+                bAnyDLFailed = True
                 If fs IsNot Nothing Then fs.Close()
-                If x IsNot Nothing Then x.Close()
+                If response IsNot Nothing Then response.Close()
             End Try
             If Not bDLFailed Then
                 System.Windows.Forms.Application.DoEvents()
@@ -181,7 +181,7 @@ Public Class http_downloader
 
         RaiseEvent DownloadComplete()
 
-        If ret Then
+        If bAnyDLFailed Then
             Return False
         End If
         Return True
