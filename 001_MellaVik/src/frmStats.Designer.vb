@@ -62,7 +62,7 @@ Partial Class frmStats
     Friend WithEvents lblgunKPD As System.Windows.Forms.Label
     Friend WithEvents lblgunUse As System.Windows.Forms.Label
     Friend WithEvents lblgunAccuracy As System.Windows.Forms.Label
-    Friend WithEvents lblGuns As System.Windows.Forms.ListBox
+    Friend WithEvents lstGuns As System.Windows.Forms.ListBox
     Friend WithEvents lstMaps As System.Windows.Forms.ListBox
     Friend WithEvents Label24 As System.Windows.Forms.Label
     Friend WithEvents Label25 As System.Windows.Forms.Label
@@ -142,7 +142,7 @@ Partial Class frmStats
         Me.Label18 = New System.Windows.Forms.Label
         Me.Label17 = New System.Windows.Forms.Label
         Me.Label16 = New System.Windows.Forms.Label
-        Me.lblGuns = New System.Windows.Forms.ListBox
+        Me.lstGuns = New System.Windows.Forms.ListBox
         Me.tabMaps = New System.Windows.Forms.TabPage
         Me.lblmapKVD = New System.Windows.Forms.Label
         Me.lblmapDeaths = New System.Windows.Forms.Label
@@ -489,7 +489,7 @@ Partial Class frmStats
         Me.tabGuns.Controls.Add(Me.Label18)
         Me.tabGuns.Controls.Add(Me.Label17)
         Me.tabGuns.Controls.Add(Me.Label16)
-        Me.tabGuns.Controls.Add(Me.lblGuns)
+        Me.tabGuns.Controls.Add(Me.lstGuns)
         Me.tabGuns.Location = New System.Drawing.Point(4, 22)
         Me.tabGuns.Name = "tabGuns"
         Me.tabGuns.Size = New System.Drawing.Size(320, 190)
@@ -586,13 +586,13 @@ Partial Class frmStats
         Me.Label16.TabIndex = 1
         Me.Label16.Text = "Kills:"
         '
-        'lblGuns
+        'lstGuns
         '
-        Me.lblGuns.Items.AddRange(New Object() {"30 Cal", "American Knife", "Bar", "Bazooka", "C96", "Colt", "Frag German", "Frag US", "Garand", "K98", "K98 Scoped", "M1 Carbine", "Mg42", "Mp40", "Mp44", "P38", "Pschreck", "Spade", "Thompson"})
-        Me.lblGuns.Location = New System.Drawing.Point(8, 8)
-        Me.lblGuns.Name = "lblGuns"
-        Me.lblGuns.Size = New System.Drawing.Size(96, 173)
-        Me.lblGuns.TabIndex = 0
+        Me.lstGuns.Items.AddRange(New Object() {"30 Cal", "American Knife", "Bar", "Bazooka", "C96", "Colt", "Frag German", "Frag US", "Garand", "K98", "K98 Scoped", "M1 Carbine", "Mg42", "Mp40", "Mp44", "P38", "Pschreck", "Spade", "Thompson"})
+        Me.lstGuns.Location = New System.Drawing.Point(8, 8)
+        Me.lstGuns.Name = "lstGuns"
+        Me.lstGuns.Size = New System.Drawing.Size(96, 173)
+        Me.lstGuns.TabIndex = 0
         '
         'tabMaps
         '

@@ -2,7 +2,7 @@ Public Class updater
 
     Private WithEvents _HTTPDownloader As New pelvifen.http_downloader
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub updater_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.ShowInTaskbar = False
         Me.BringToFront()
     End Sub

@@ -48,7 +48,7 @@ Public Class http_downloader
 
 #Region "Delegates"
     Public Delegate Sub DownloadFailedEventHandler(DownloadURLItem As http_downloaderItem, DownloadError As String)
-    Public Delegate Sub OnCanelEventHandler()
+    Public Delegate Sub OnCancelEventHandler()
     Public Delegate Sub StartedFileDownloadEventHandler(DownloadURLItem As http_downloaderItem)
     Public Delegate Sub BytesReceivedEventHandler(DownloadURLItem As http_downloaderItem, Bytes As Integer, TotalBytes As Integer)
     Public Delegate Sub EndFileDownloadEventHandler(DownloadURLItem As http_downloaderItem)
@@ -56,7 +56,7 @@ Public Class http_downloader
 #End Region
 
     Public Event DownloadFailed As DownloadFailedEventHandler
-    Public Event OnCanel As OnCanelEventHandler
+    Public Event OnCancel As OnCancelEventHandler
     Public Event StartedFileDownload As StartedFileDownloadEventHandler
     Public Event BytesReceived As BytesReceivedEventHandler
     Public Event EndFileDownload As EndFileDownloadEventHandler
@@ -91,7 +91,7 @@ Public Class http_downloader
 
     Public Sub Cancel()
         _Cancel = True
-        RaiseEvent OnCanel()
+        RaiseEvent OnCancel()
     End Sub
 
     Public Function Download() As Boolean

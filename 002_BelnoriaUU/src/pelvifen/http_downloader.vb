@@ -7,7 +7,7 @@ Public Class http_downloader
 
     Event DownloadComplete()
     Event BytesReceived(ByVal DownloadURLItem As http_downloaderItem, ByVal Bytes As Integer, ByVal TotalBytes As Integer)
-    Event OnCanel()
+    Event OnCancel()
     Event DownloadFailed(ByVal DownloadURLItem As http_downloaderItem, ByVal DownloadError As String)
     Event StartedFileDownload(ByVal DownloadURLItem As http_downloaderItem)
     Event EndFileDownload(ByVal DownloadURLItem As http_downloaderItem)
@@ -67,7 +67,7 @@ Public Class http_downloader
         'cancels the downloading
         _Cancel = True
 
-        RaiseEvent OnCanel()
+        RaiseEvent OnCancel()
     End Sub
 
     Function Download() As Boolean
