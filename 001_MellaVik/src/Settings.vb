@@ -23,17 +23,17 @@ Public Class Settings
 
 	'Creates settings dialogs
 	Public Sub CreateSettings()
-		Dim btnOK As New Button()
+		Dim btnOK As Button
 		Dim btnCancel As Button
 		Dim X, SetX, SetW As Integer
 		Dim Y As Integer
-		Dim cbTemp As New CheckBox()
-		Dim lblTemp As New System.Windows.Forms.Label()
-		Dim radTemp As New System.Windows.Forms.RadioButton()
+		Dim cbTemp As CheckBox
+		Dim lblTemp As System.Windows.Forms.Label
+		Dim radTemp As System.Windows.Forms.RadioButton
 		Dim SetY As Integer = 7
-		Dim trbTemp As New TrackBar()
+		Dim trbTemp As TrackBar
 		Dim tmpsplit() As String
-		Dim tbTemp As New System.Windows.Forms.TextBox()
+		Dim tbTemp As System.Windows.Forms.TextBox
 
 		SetX = 15
 
