@@ -138,9 +138,6 @@ Public Class http_downloader
                 ' A cancelled download is only part of the file, so it must not replace the one in place
                 bfileError = _Cancel
 
-                bret = 0
-                bread = 0
-
                 f.Close() 'Close file stream
                 stream.Close()
                 ResponseObj.Close()
